@@ -1,8 +1,6 @@
 ' Stand-in for the report viewer library, a paid library that no package registry serves: it reads
 ' an RDLC report definition, binds its datasets and renders their rows as plain data.
-Imports System.Collections
 Imports System.Collections.Concurrent
-Imports System.Xml.Linq
 Imports Syncfusion.Reports.EJ
 
 Namespace Syncfusion.Reports.EJ

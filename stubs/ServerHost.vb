@@ -3,7 +3,6 @@
 Imports System.ComponentModel.Composition.Hosting
 Imports System.Resources
 Imports System.Web
-Imports System.Xml.Linq
 Imports Microsoft.LightSwitch.Model
 Imports Microsoft.LightSwitch.ServerGenerated
 Imports Microsoft.LightSwitch.Threading

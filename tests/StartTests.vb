@@ -1,4 +1,3 @@
-Imports System.Xml.Linq
 Imports LightSwitchApplication
 Imports Microsoft.LightSwitch.Server
 Imports Xunit
