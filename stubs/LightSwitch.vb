@@ -92,7 +92,8 @@ Namespace Microsoft.LightSwitch.Framework.Server
 
         Protected Sub New()
             Details = New TDetails()
-            ' The details type registers its initializers when it is initialized.
+            ' Creating an instance of a beforefieldinit type does not run its type initializer, where
+            ' the details' Entry registers the application's initializers: run it here.
             System.Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(TDetails).TypeHandle)
         End Sub
     End Class
