@@ -31,6 +31,6 @@ missing=$(for p in mono-devel mono-fastcgi-server4 nginx-light; do dpkg -s $p >/
 if [ -n "$missing" ]; then apt-get update && apt-get install -y $missing; fi
 dotnet build tests/Tests.vbproj
 serve &
-curl -s -o /dev/null --retry 30 --retry-connrefused --retry-delay 1 http://127.0.0.1:$PORT/
+curl -s -o $run/ready --retry 30 --retry-connrefused --retry-delay 1 http://127.0.0.1:$PORT/
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 SITE_URL=http://127.0.0.1:$PORT MONO_IOMAP=all mono $packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/net48/Tests.dll -noshadow
