@@ -29,7 +29,7 @@ Public Class RDLCReportController
         Dim appPath As String = HttpContext.Current.Server.MapPath("~/")
         ' GetFullPath canonicalises the folder for the prefix test below, and the trailing
         ' separator keeps a sibling such as ReportTemplateX from matching.
-        Dim templateFolder As String = Path.GetFullPath(appPath + "bin\\ReportViewerSample.Server\\ReportTemplate\\")
+        Dim templateFolder As String = Path.GetFullPath(appPath + "bin\ReportViewerSample.Server\ReportTemplate\")
         Dim reportPath As String = Path.GetFullPath(templateFolder + reportName)
         ' Any resolved path outside the template folder, such as a name containing ..\ segments,
         ' is rejected with 400 Bad Request.
