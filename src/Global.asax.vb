@@ -19,7 +19,7 @@ Public Class Global_asax
     End Sub
 
     Sub Application_AuthenticateRequest(ByVal sender As Object, ByVal e As EventArgs)
-        ' Fires upon attempting to authenticate the use
+        ' Fires upon attempting to authenticate the user
 
     End Sub
 
